@@ -285,7 +285,7 @@ namespace FINET
                     // When the bias is nonzero, the first node of each layer whose type matches
                     // NetworkType.HiddenNode is fixed to mBiasValue and its weighted sum is
                     // discarded. That node then acts as a constant input to the next layer.
-                    if (mBiasValue != 0 && aOutputNode.NodeType == (int)NetworkType.HiddenNode && aOutputNodeIndex == 0)
+                    if (mBiasValue != 0 && aOutputNode.NodeType == (int)FINET.NetworkType.HiddenNode && aOutputNodeIndex == 0)
                     {
                     // IF BIAS ACTIVE AND NODE IS A HIDDEN NODE AND NODE IS THE FIRST HIDDEN NODE (BIAS NODE) IN THE LAYER
                         aOutputNode.NodeValue = mBiasValue;

@@ -188,7 +188,7 @@ namespace FINET
                     } // FOR EACH INPUT NODE
                     // With a nonzero bias, the first node of each layer whose type matches
                     // NetworkType.HiddenNode holds mBiasValue instead of its sum.
-                    if (mBiasValue != 0 && aOutputNode.NodeType == (int)NetworkType.HiddenNode && aOutputNodeIndex == 0)
+                    if (mBiasValue != 0 && aOutputNode.NodeType == (int)FINET.NetworkType.HiddenNode && aOutputNodeIndex == 0)
                     {
                     // IF BIAS ACTIVE AND NODE IS A HIDDEN NODE AND NODE IS THE FIRST HIDDEN NODE (BIAS NODE) IN THE LAYER
                         aOutputNode.NodeValue = mBiasValue;
