@@ -325,8 +325,8 @@ namespace FINET
 					tOutputTargetIndex = int.Parse(
 						patternString.Substring( indexOfFirstComma + 1, indexOfSecondComma - indexOfFirstComma - 1 ) );
 					tInputBitPattern = patternString.Substring( indexOfSecondComma + 1, subStringLength - indexOfSecondComma - 1 );
+					CreateOneSampleBitPattern( tOutputTargetDescription, tOutputTargetIndex, tInputBitPattern );
 				}
-				CreateOneSampleBitPattern( tOutputTargetDescription, tOutputTargetIndex, tInputBitPattern );
 			}
 			streamReader.Close();
 		}
