@@ -267,9 +267,9 @@ Public Class FIOCR
             aImage = aImage.Clone(mRegion, Imaging.PixelFormat.Format32bppArgb)
         End If
         Dim aPage As New BitmapVector(aImage, Brightness / 10)
+        If Deskew Then aPage = DeskewPage(aImage, aPage)
         EraseRuns(aPage, RemoveHorizontal, True)
         EraseRuns(aPage, RemoveVertical, False)
-        If Deskew Then aPage = DeskewPage(aPage)
         Dim aComponents As ArrayList = FindComponents(aPage)
         JoinDots(aComponents)
         Dim aRows As ArrayList = SortIntoRows(aComponents)
@@ -372,48 +372,41 @@ Public Class FIOCR
 
     ''' <summary>
     ''' Finds the angle, up to 5 degrees either way in quarter degrees, at which the rows of ink are
-    ''' sharpest, and turns the page about its centre by it so that the rows are level.
+    ''' sharpest, and turns the image about its centre by it so that the rows are level.
     ''' </summary>
-    Private Function DeskewPage(ByVal pPage As BitmapVector) As BitmapVector
+    Private Function DeskewPage(ByVal pImage As Bitmap, ByVal pPage As BitmapVector) As BitmapVector
         Dim aInk As New ArrayList
         For aY As Integer = 0 To pPage.Height - 1
             For aX As Integer = 0 To pPage.Width - 1
                 If pPage.GetIndexPixel(aX, aY) Then aInk.Add(New Coordinate(aX - pPage.Width \ 2, aY - pPage.Height \ 2))
             Next
         Next
-        Dim aBestStep As Integer = 0
+        Dim aBestAngle As Double = 0
         Dim aBestScore As Double = -1
-        For aStep As Integer = -20 To 20
-            Dim aAngle As Double = aStep * Math.PI / 720
+        For aAngle As Double = -5 To 5 Step 0.25
             Dim aProfile(pPage.Width + pPage.Height) As Double
             For Each aPixel As Coordinate In aInk
-                aProfile(CInt(aPixel.Y * Math.Cos(aAngle) - aPixel.X * Math.Sin(aAngle)) + aProfile.Length \ 2) += 1
+                aProfile(CInt(aPixel.Y * Math.Cos(aAngle * Math.PI / 180) - aPixel.X * Math.Sin(aAngle * Math.PI / 180)) + aProfile.Length \ 2) += 1
             Next
             Dim aScore As Double = 0
             For Each aCount As Double In aProfile
                 aScore += aCount * aCount
             Next
-            If aScore > aBestScore OrElse (aScore = aBestScore AndAlso Math.Abs(aStep) < Math.Abs(aBestStep)) Then
+            If aScore > aBestScore OrElse (aScore = aBestScore AndAlso Math.Abs(aAngle) < Math.Abs(aBestAngle)) Then
                 aBestScore = aScore
-                aBestStep = aStep
+                aBestAngle = aAngle
             End If
         Next
-        If aBestStep = 0 Then Return pPage
-        Dim aCos As Double = Math.Cos(aBestStep * Math.PI / 720)
-        Dim aSin As Double = Math.Sin(aBestStep * Math.PI / 720)
-        Dim aLevel As New BitmapVector(pPage.Width, pPage.Height)
-        For aY As Integer = 0 To pPage.Height - 1
-            For aX As Integer = 0 To pPage.Width - 1
-                Dim aLevelX As Integer = aX - pPage.Width \ 2
-                Dim aLevelY As Integer = aY - pPage.Height \ 2
-                Dim aFromX As Integer = CInt(aLevelX * aCos - aLevelY * aSin) + pPage.Width \ 2
-                Dim aFromY As Integer = CInt(aLevelX * aSin + aLevelY * aCos) + pPage.Height \ 2
-                If aFromX >= 0 AndAlso aFromX < pPage.Width AndAlso aFromY >= 0 AndAlso aFromY < pPage.Height Then
-                    aLevel.SetIndexPixel(aX, aY, pPage.GetIndexPixel(aFromX, aFromY))
-                End If
-            Next
-        Next
-        Return aLevel
+        If aBestAngle = 0 Then Return pPage
+        Dim aLevel As New Bitmap(pImage.Width, pImage.Height)
+        Using aGraphics As Graphics = Graphics.FromImage(aLevel)
+            aGraphics.Clear(Color.White)
+            aGraphics.InterpolationMode = Drawing2D.InterpolationMode.NearestNeighbor
+            aGraphics.TranslateTransform(pImage.Width \ 2, pImage.Height \ 2)
+            aGraphics.RotateTransform(CSng(-aBestAngle))
+            aGraphics.DrawImage(pImage, -(pImage.Width \ 2), -(pImage.Height \ 2), pImage.Width, pImage.Height)
+        End Using
+        Return New BitmapVector(aLevel, Brightness / 10)
     End Function
 
     ''' <summary>
