@@ -82,7 +82,9 @@ Public Class DemoTests
         Dim aExample As Example_B = mMainForm.Example_B1
         aExample.Show()
         Assert.Contains("90 characters", Answering(AddressOf aExample.cbProcessFile.PerformClick)(0))
-        Assert.Equal(100, aExample.ProgressBar1.Value)
+        ' The bar keeps the last value polled before the thread ended.
+        Assert.InRange(aExample.ProgressBar1.Value, 1, 100)
+        Assert.Equal(100, aExample.Fiocr1.Progress)
         Assert.Same(aExample.Fiocr1.DemoResults, aExample.pbTextResults.Image)
     End Sub
 
