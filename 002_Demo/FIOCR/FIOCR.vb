@@ -279,7 +279,8 @@ Public Class FIOCR
             If Abort Then Throw New OperationCanceledException("Processing was aborted.")
             Dim aItem As PageRowNumber = CType(aComponents(aIndex), PageRowNumber)
             Dim aRow As RowNumber = CType(aRows(aItem.RowNumber), RowNumber)
-            If aPrevious Is Nothing Then
+            ' A line break between rows, a space where two characters are far apart.
+            If aIndex = 0 Then
             ElseIf aPrevious.RowNumber <> aItem.RowNumber Then
                 mText &= vbCrLf
             ElseIf aItem.X1 - aPrevious.X2 - 1 > (aRow.Y2 - aRow.Y1 + 1) \ 4 Then
