@@ -228,10 +228,12 @@ Public Class FIOCR
         For Each aHeader As String In New String() {"Index", "Character", "Left", "Top", "Width", "Height"}
             pListView.Columns.Add(aHeader, 64, HorizontalAlignment.Left)
         Next
+        pListView.BeginUpdate()
         For aIndex As Integer = 0 To mCharacterList.Count - 1
             Dim aItem As PageRowNumber = CType(mCharacterList(aIndex), PageRowNumber)
             pListView.Items.Add(New ListViewItem(New String() {aIndex.ToString, CStr(mCharacterValueList(aIndex)), (aItem.X1 + mRegion.X).ToString, (aItem.Y1 + mRegion.Y).ToString, aItem.Width.ToString, aItem.Height.ToString}))
         Next
+        pListView.EndUpdate()
     End Sub
 
     Public Function ReducedSampleString(ByVal pIndex As Integer) As String
