@@ -212,10 +212,10 @@ namespace FINET
         } // CREATE
         /// <summary>
         /// Each pass makes as many random picks as there are samples, so within a pass some samples
-        /// may be used twice and others skipped. The loop ends only when the error left by the last
-        /// BackPropagate call is at or below the threshold and at least two passes have run.
-        /// aTrainingSteps starts at -1 and reads 0 after the first pass, which still fails the
-        /// "less than 1" test.
+        /// may be used twice and others skipped. The loop ends when the errors of the pass's
+        /// BackPropagate calls add up to at most the threshold and at least two passes have run, or
+        /// when MAXIMUM_TRAINING_PASSES passes have run. aTrainingSteps starts at -1 and reads 0
+        /// after the first pass, which still fails the "less than 1" test.
         /// </summary>
         public void Train(double pLearningRate, double pErrorThreshHold)
         {
@@ -225,13 +225,14 @@ namespace FINET
             }
             int aLoop = 0;
             int aTrainingSteps = -1;
+            double aPassError = 0;
             mLearningRate = (double)pLearningRate;
             mErrorThreshHold = (double)pErrorThreshHold;
-            // With an empty sample list no BackPropagate call runs, so the error stays at 999 and
-            // the loop can end only if the threshold is at least that high.
+            // With an empty sample list no BackPropagate call runs, so the error stays at 999.
             mNetworkError = 999;
             do 
             {
+                aPassError = 0;
                 for (int aS = 0; aS < mSampleList.Count; aS++)
                 {
                     // GetRandomInt redraws until the index differs from the previous pick, so the
@@ -241,6 +242,7 @@ namespace FINET
                     InputOneSamplePatternToNetwork(aLoop);
                     ForwardPropagateInputPattern();
                     BackPropagate();
+                    aPassError = aPassError + mNetworkError;
                 } // FOR EACH SAMPLE
                 // In C#, -1 % 10 is -1, so nothing prints after the first pass. The error prints
                 // after the passes where the counter reads 0, 10, 20 and so on.
@@ -250,7 +252,7 @@ namespace FINET
                 }
                 aTrainingSteps++;
             }
-            while ((mNetworkError > mErrorThreshHold) || (aTrainingSteps < 1)); // do 
+            while (((aPassError > mErrorThreshHold) || (aTrainingSteps < 1)) && (aTrainingSteps < MAXIMUM_TRAINING_PASSES)); // do 
         } // Train
         /// <summary>
         /// Computes node values layer by layer from layer 1 upward, so each layer reads the values
@@ -328,7 +330,7 @@ namespace FINET
                 mNetworkError = mNetworkError + (0.5 * UT.Square(aDifference));
                 // mTotalNetworkError is not reset here, so it keeps growing across samples and
                 // passes.
-                mTotalNetworkError = mTotalNetworkError + mNetworkError; 
+                mTotalNetworkError = mTotalNetworkError + (0.5 * UT.Square(aDifference)); 
             } // FOR EACH OUTPUT NODE
             // ADJUST ERRORS FOR HIDDEN LAYERS
             for (int i = (mLayerList.Count - 1); i > 1; i--)

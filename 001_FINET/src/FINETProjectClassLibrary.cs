@@ -23,6 +23,8 @@ namespace FINET
 		public const int TARGET_NODE_TYPE = 4;
 		public const int BIAS_NODE_TYPE = 5;
 
+		public const int MAXIMUM_TRAINING_PASSES = 10000; // Train gives up on samples it cannot learn
+
 		protected int mTotalInputNodes;
 		protected int mTotalOutputNodes;
 		protected int mTotalHiddenLayers;
@@ -196,6 +198,10 @@ namespace FINET
 				tSample.ExpandInputValueList( tInputValueList );
 				tOutputTargetValueList = tRow[ "OutputTargetValueList" ].ToString();
 				tSample.ExpandOutputTargetValueList( tOutputTargetValueList );
+				tSample.InputBitPattern = tRow[ "InputBitPattern" ].ToString();
+				tSample.SampleDescription1 = tRow[ "SampleDescription1" ].ToString();
+				tSample.SampleDescription2 = tRow[ "SampleDescription2" ].ToString();
+				tSample.SampleDescription3 = tRow[ "SampleDescription3" ].ToString();
 			}
 
 			DumpSamples( 5 );
@@ -311,24 +317,30 @@ namespace FINET
 			int indexOfFirstComma = -1;
 			int indexOfSecondComma = -1;
 			int subStringLength = -1;
-			while( ( patternString = streamReader.ReadLine() ) != null )
+			try
 			{
-				patternString = patternString.Replace( " ", "" ); // remove occurances of " "
-				indexOfFirstComma = patternString.IndexOf( ",", 0 );
-				indexOfSecondComma = patternString.IndexOf( ",", ( indexOfFirstComma + 1 ) );
-				subStringLength = patternString.Length;
-				if( ( ( subStringLength > indexOfSecondComma ) && ( indexOfSecondComma > indexOfFirstComma ) ) &&
-					( ( indexOfSecondComma - indexOfFirstComma ) > 0 &&
-					( ( subStringLength - indexOfSecondComma - 1 ) == mTotalInputNodes ) ) )
+				while( ( patternString = streamReader.ReadLine() ) != null )
 				{
-					tOutputTargetDescription = patternString.Substring( 0, indexOfFirstComma );
-					tOutputTargetIndex = int.Parse(
-						patternString.Substring( indexOfFirstComma + 1, indexOfSecondComma - indexOfFirstComma - 1 ) );
-					tInputBitPattern = patternString.Substring( indexOfSecondComma + 1, subStringLength - indexOfSecondComma - 1 );
-					CreateOneSampleBitPattern( tOutputTargetDescription, tOutputTargetIndex, tInputBitPattern );
+					patternString = patternString.Replace( " ", "" ); // remove occurances of " "
+					indexOfFirstComma = patternString.IndexOf( ",", 0 );
+					indexOfSecondComma = patternString.IndexOf( ",", ( indexOfFirstComma + 1 ) );
+					subStringLength = patternString.Length;
+					if( ( ( subStringLength > indexOfSecondComma ) && ( indexOfSecondComma > indexOfFirstComma ) ) &&
+						( ( indexOfSecondComma - indexOfFirstComma ) > 0 &&
+						( ( subStringLength - indexOfSecondComma - 1 ) == mTotalInputNodes ) ) )
+					{
+						tOutputTargetDescription = patternString.Substring( 0, indexOfFirstComma );
+						tOutputTargetIndex = int.Parse(
+							patternString.Substring( indexOfFirstComma + 1, indexOfSecondComma - indexOfFirstComma - 1 ) );
+						tInputBitPattern = patternString.Substring( indexOfSecondComma + 1, subStringLength - indexOfSecondComma - 1 );
+						CreateOneSampleBitPattern( tOutputTargetDescription, tOutputTargetIndex, tInputBitPattern );
+					}
 				}
 			}
-			streamReader.Close();
+			finally
+			{
+				streamReader.Close();
+			}
 		}
 
 		public SS CreateOneSampleBitPattern( string pOutputTargetDescription, int pOutputTargetIndex, string pInputBitPattern )
@@ -345,10 +357,10 @@ namespace FINET
 			mSampleList.Add( tSampleInput );
 		}
 
-		public void SetSampleInputValue( int pIndex, double pValue )
+		public void SetSampleInputValue( int pSampleIndex, int pPatternIndex, double pValue )
 		{
-			ND tNode = ( ND ) mInputNodeList[ pIndex ];
-			tNode.NodeValue = pValue;
+			SS tTestPattern = ( SS ) mSampleList[ pSampleIndex ];
+			tTestPattern.SetInputValue( pPatternIndex, pValue );
 		}
 
 		public void SetSampleOutputTargetValue( int pSampleIndex, int pPatternIndex, double pValue )
@@ -544,7 +556,7 @@ namespace FINET
 		{
 			ND tNode = ( ND ) mOutputNodeList[ 0 ];
 
-			double tValue = 0;
+			double tValue = tNode.NodeValue;
 			int i = 0;
 			for( i = 0; i < mOutputNodeList.Count; i++ )
 			{
@@ -673,10 +685,12 @@ namespace FINET
 			// spin through the available samples (mod them)
 			int tIndex = 0;
 			int tIterations = -1;
+			double tPassError = 0;
 			mLearningRate = pLearningRate;
 			mErrorThreshHold = pErrorThreshHold;
 			do
 			{
+				tPassError = 0;
 				for( int i = 0; i < mSampleList.Count; i++ )
 				{
 					tIndex = Utilities.GetRandomInt( tIndex, 0, ( mSampleList.Count - 1 ) );
@@ -684,11 +698,12 @@ namespace FINET
 
 					SimulateNet();
 					ComputeError();
+					tPassError += mNetworkError;
 					if( tIterations > 0 ) // the algorithm gets stuck if no correction is made to weights from the outset
 						AdjustWeights();
 				}
 				tIterations++;
-			} while( ( mNetworkError > mErrorThreshHold ) || ( tIterations < 1 ) ); // do 1 token adjustment
+			} while( ( ( tPassError > mErrorThreshHold ) || ( tIterations < 1 ) ) && ( tIterations < MAXIMUM_TRAINING_PASSES ) ); // do 1 token adjustment
 		}
 
 		private void ComputeError()

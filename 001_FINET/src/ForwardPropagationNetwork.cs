@@ -130,11 +130,13 @@ namespace FINET
         }
         /// <summary>
         /// Each pass feeds as many randomly chosen samples as the list holds through the forward
-        /// pass only, never picking the same index twice in a row. The loop repeats until
-        /// mNetworkError is at or below the threshold and at least two passes have run.
+        /// pass only, never picking the same index twice in a row, and sums their output errors in
+        /// mNetworkError. The loop repeats until that sum is at or below the threshold and at least
+        /// two passes have run, or until MAXIMUM_TRAINING_PASSES passes have run.
         /// </summary>
         public void Train(double pLearningRate, double pErrorThreshHold)
         {
+            ND aNode;
             int aLoop = 0;
             int aTrainingSteps = -1;
             mLearningRate = (double)pLearningRate;
@@ -142,11 +144,17 @@ namespace FINET
             mNetworkError = 999;
             do 
             {
+                mNetworkError = 0;
                 for (int aS = 0; aS < mSampleList.Count; aS++)
                 {
                     aLoop = Utilities.GetRandomInt(aLoop, 0, mSampleList.Count - 1);
                     InputOneSamplePatternToNetwork(aLoop);
                     ForwardPropagateInputPattern();
+                    for (int aN = 0; aN < mOutputNodeList.Count; aN++)
+                    {
+                        aNode = (ND)mOutputNodeList[aN];
+                        mNetworkError = mNetworkError + (0.5 * UT.Square(aNode.TargetValue - aNode.NodeValue));
+                    } // FOR EACH OUTPUT NODE
                 } // FOR EACH SAMPLE
                 // The counter starts at -1, so the error prints after the passes where it reads 0,
                 // 100, 200 and so on.
@@ -156,7 +164,7 @@ namespace FINET
                 }
                 aTrainingSteps++;
             }
-            while ((mNetworkError > mErrorThreshHold) || (aTrainingSteps < 1)); // do 
+            while (((mNetworkError > mErrorThreshHold) || (aTrainingSteps < 1)) && (aTrainingSteps < MAXIMUM_TRAINING_PASSES)); // do 
         } // Train
         /// <summary>
         /// Sets each node in layers 1 onward from the layer below, pairing link k with source node

@@ -44,7 +44,8 @@ namespace FINET
             }           
         } // CONSTRUCTOR
         /// <summary>
-        /// Each weight is followed by "/", so weights 0.25 and -0.4 give "0.25/-0.4/".
+        /// Each weight is followed by "/", so weights 0.25 and -0.4 give "0.25/-0.4/". Written with
+        /// the invariant culture, as ToDouble reads it.
         /// </summary>
         public string CompressLinkWeightList()
         {
@@ -53,7 +54,7 @@ namespace FINET
             for (int b = 0; b < mLinkList.Count; b++)
             {
                 aLink = (LK)mLinkList[b];
-                aCompressedString = aCompressedString + aLink.LinkWeight.ToString() + "/";
+                aCompressedString = aCompressedString + aLink.LinkWeight.ToString(System.Globalization.CultureInfo.InvariantCulture) + "/";
             }
             return(aCompressedString);
         } // CompressLinkWeightList

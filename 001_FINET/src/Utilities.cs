@@ -78,18 +78,18 @@ namespace FINET
             do
             {
                  aI  = R.RandomRange(pLow, pHigh);
-            }
-             while (aI == pPrevious);
-            // IF LOW IS NEGATIVE, NEGATE SOME PERCENTAGE OF THE RESULTS
-            if (pLow < 0)
-            {
-                // FORCE THE VALUE TO BE NEGATIVE 50% OF THE TIME
-                int aCoin = R.RandomRange(1, 2);
-                if (aCoin == 1)
+                // IF LOW IS NEGATIVE, NEGATE SOME PERCENTAGE OF THE RESULTS
+                if (pLow < 0)
                 {
-                    aI = aI * -1;
+                    // FORCE THE VALUE TO BE NEGATIVE 50% OF THE TIME
+                    int aCoin = R.RandomRange(1, 2);
+                    if (aCoin == 1)
+                    {
+                        aI = aI * -1;
+                    }
                 }
             }
+             while (aI == pPrevious);
             return(aI);
         }
         /// <summary>

@@ -32,6 +32,11 @@ namespace FINET.Tests
             return aFileName;
         }
 
+        private static void Finishes(Action pAction)
+        {
+            Assert.True(System.Threading.Tasks.Task.Run(pAction).Wait(60000));
+        }
+
         [Fact]
         public void AdalineTrainedOnBitPatternsNamesEachSampleAndReports()
         {
@@ -47,6 +52,12 @@ namespace FINET.Tests
             string aReport = RunPrinting(aNetwork.ReportNetwork);
             Assert.Contains("Layer: 1", aReport);
             Assert.Contains("Desc:   Bar", aReport);
+
+            // One pattern with two names can't be learnt: training gives up.
+            aNetwork.RemoveAllSamples();
+            aNetwork.CreateOneSampleBitPattern("Plus", 0, "010111010");
+            aNetwork.CreateOneSampleBitPattern("Minus", 1, "010111010");
+            Finishes(() => aNetwork.Train(0.02, 0.001));
         }
 
         [Fact]
@@ -85,6 +96,11 @@ namespace FINET.Tests
             Assert.Contains("Right/Right", aRun);
             Assert.Contains("Left/Left", aRun);
             Assert.Equal("Left", aNetwork.GetNetworkOutputDescription(0));
+
+            // Training runs the samples forward and sums their errors, which these weights keep
+            // above the threshold: it gives up.
+            Finishes(() => RunPrinting(() => aNetwork.Train(0.5, 0.0001)));
+            Assert.InRange(aNetwork.NetworkError, 0.0001, 2);
         }
 
         [Fact]
@@ -98,7 +114,9 @@ namespace FINET.Tests
             Assert.Equal(1, aBlank.GetOutputTargetValue(1));
             aNetwork.SetSampleOutputTargetValue(0, 0, 0.75);
             aNetwork.SetSampleOutputDescription(0, "Uno");
+            aNetwork.SetSampleInputValue(0, 2, 0.125);
             Assert.Equal(0.75, aBlank.GetOutputTargetValue(0));
+            Assert.Equal(0.125, aBlank.GetInputValue(2));
             Assert.Equal("Uno", aBlank.ToString());
 
             SS aPattern = aNetwork.CreateOneSampleBitPattern("Two", 0, "1x1");
@@ -126,6 +144,21 @@ namespace FINET.Tests
             aNode.ExpandLinkWeightList("");
             Assert.Equal(0.5, ((LK)aNode.LinkList[0]).LinkWeight);
             Assert.Throws<ArgumentOutOfRangeException>(() => aNode.ExpandLinkWeightList("1/2/"));
+
+            // The weights come back the same where the decimal separator is a comma.
+            System.Globalization.CultureInfo aCulture = System.Globalization.CultureInfo.CurrentCulture;
+            System.Threading.Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("de-DE");
+            try
+            {
+                aNode.ExpandLinkWeightList("0.5/-0.25/2/");
+                ND aCopy = new ND(1, 3, 3);
+                aCopy.ExpandLinkWeightList(aNode.CompressLinkWeightList());
+                Assert.Equal(-0.25, ((LK)aCopy.LinkList[1]).LinkWeight);
+            }
+            finally
+            {
+                System.Threading.Thread.CurrentThread.CurrentCulture = aCulture;
+            }
         }
 
         [Fact]
