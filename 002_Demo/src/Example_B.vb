@@ -37,6 +37,10 @@ Partial Public Class Example_B
 
         ' Copy the currently selected area to the FIOCR.BitmapImage
         Fiocr1.BitmapImage = Fiocr1.PictureBox.Copy
+        ' Both process buttons are disabled first, so a click handled during DoEvents below cannot
+        ' start a second run on the same component.
+        cbProcessSelection.Enabled = False
+        cbProcessFile.Enabled = False
         ' Process the OCR.  The Process_Start launchs the analysis in a separate thread leaving 
         ' the main thread to wait for interaction with the user and update the progressbar (myThread.IsAlive)
         myThread = Fiocr1.Process_Start
@@ -58,6 +62,8 @@ Partial Public Class Example_B
         MsgBox(fiocr1.DemoMessage)
         ' Clear the waitcursos
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Arrow
+        cbProcessSelection.Enabled = True
+        cbProcessFile.Enabled = True
     End Sub
 
     ''' <summary>
@@ -71,6 +77,8 @@ Partial Public Class Example_B
         ' as an example of how to code it.  You should NOT sit in the WaitCursos loop in your program.
         ' Move your class and toggle the global Boolean when complete for a very smooth transition.
 
+        cbProcessSelection.Enabled = False
+        cbProcessFile.Enabled = False
         ' Process the OCR.  The Process_Start launchs the analysis in a separate thread leaving 
         ' the main thread to wait for interaction with the user and update the progressbar (myThread.IsAlive)
         myThread = Fiocr1.Process_Start
@@ -91,6 +99,8 @@ Partial Public Class Example_B
         MsgBox(fiocr1.DemoMessage)
         ' Clear the waitcursos
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Arrow
+        cbProcessSelection.Enabled = True
+        cbProcessFile.Enabled = True
     End Sub
 
     Private Sub Example_B_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Resize

@@ -25,6 +25,10 @@ Public Class Example_C
         ' The selected area must be copied into BitmapImage before Process_Start, or the run uses
         ' the previous image.
         Fiocr1.BitmapImage = Fiocr1.PictureBox.Copy()         ' because User Selected area of Image
+        ' Both process buttons are disabled first, so a click handled during DoEvents below cannot
+        ' start a second run on the same component.
+        cbProcessSelection.Enabled = False
+        cbProcessFile.Enabled = False
         ' Start the Demostration Processing
         myThread = Fiocr1.Process_Start()
         ' Update the ProgressBar while processing.
@@ -40,10 +44,14 @@ Public Class Example_C
         pbTextResults.Image = Fiocr1.DemoResults
         MsgBox(Fiocr1.DemoMessage)
         System.Windows.Forms.Cursor.Current = Cursors.Arrow
+        cbProcessSelection.Enabled = True
+        cbProcessFile.Enabled = True
     End Sub
 
     Private Sub cbProcessFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbProcessFile.Click
         Fiocr1.BitmapImageFile = "Sample1.TIF"
+        cbProcessSelection.Enabled = False
+        cbProcessFile.Enabled = False
         ' Start the Demostration Processing
         myThread = Fiocr1.Process_Start()
         ' Update the ProgressBar while processing.
@@ -56,6 +64,8 @@ Public Class Example_C
         pbTextResults.Image = Fiocr1.DemoResults
         MsgBox(Fiocr1.DemoMessage)
         System.Windows.Forms.Cursor.Current = Cursors.Arrow
+        cbProcessSelection.Enabled = True
+        cbProcessFile.Enabled = True
     End Sub
 
     Private Sub Example_C_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Resize

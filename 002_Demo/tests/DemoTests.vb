@@ -42,6 +42,23 @@ Public Class DemoTests
         Return aMessages
     End Function
 
+    ''' <summary>
+    ''' Like Answering, and clicks pAgain once while pAction runs.
+    ''' </summary>
+    Private Shared Function AnsweringAndClicking(ByVal pAgain As Button, ByVal pAction As Action) As List(Of String)
+        Dim aClicked As Boolean = False
+        Using aTimer As New Timer
+            aTimer.Interval = 1
+            AddHandler aTimer.Tick, Sub()
+                                        If aClicked Then Return
+                                        aClicked = True
+                                        pAgain.PerformClick()
+                                    End Sub
+            aTimer.Start()
+            Return Answering(pAction)
+        End Using
+    End Function
+
     <Fact>
     Public Sub StartShowsTheExampleMenuWithSixDescriptions()
         Assert.StartsWith("OCR Tools", mMainForm.Text)
@@ -81,7 +98,10 @@ Public Class DemoTests
     Public Sub ExampleBReadsOnAThreadWithTheProgressBar()
         Dim aExample As Example_B = mMainForm.Example_B1
         aExample.Show()
-        Assert.Contains("90 characters", Answering(AddressOf aExample.cbProcessFile.PerformClick)(0))
+        ' Process Selection clicked while the thread runs starts no second run.
+        Dim aMessages As List(Of String) = AnsweringAndClicking(aExample.cbProcessSelection, AddressOf aExample.cbProcessFile.PerformClick)
+        Assert.Single(aMessages)
+        Assert.Contains("90 characters", aMessages(0))
         ' The bar keeps the last value polled before the thread ended.
         Assert.InRange(aExample.ProgressBar1.Value, 1, 100)
         Assert.Equal(100, aExample.Fiocr1.Progress)
@@ -94,7 +114,7 @@ Public Class DemoTests
         aExample.Show()
         Assert.Same(aExample.Fiocr1, aExample.PropertyGrid1.SelectedObject)
         ComponentModel.TypeDescriptor.GetProperties(aExample.Fiocr1)("AnalyzeNumericCharacters").SetValue(aExample.Fiocr1, False)
-        Answering(AddressOf aExample.cbProcessFile.PerformClick)
+        Assert.Single(AnsweringAndClicking(aExample.cbProcessSelection, AddressOf aExample.cbProcessFile.PerformClick))
         Assert.DoesNotContain("12", aExample.Fiocr1.ToString)
         Assert.StartsWith("The quick brown fox", aExample.Fiocr1.ToString)
     End Sub
