@@ -1082,7 +1082,7 @@ namespace TELROVIK
 					count=0;
 				}
 			}
-			if (count==minLine)
+			if (count>=minLine)
 				countLineLength++;
 			return countLineLength;
 		} // end of BlackCountHorizontal
