@@ -62,9 +62,9 @@ namespace FINET
                 {
                     INVALID = false;
                     // GET THE DATA
-                    LY aLayer;
+                    Layer aLayer;
                     System.Collections.ArrayList aNodeList = new System.Collections.ArrayList();
-                    ND aNode;
+                    Node aNode;
                     DataRow aRow;
                     DataTable aTable = new DataTable(mNetworkTableName);
                     DataColumn[] aColumnList;
@@ -99,11 +99,11 @@ namespace FINET
                                                   aTotalOutputNodes, aBiasValue, aNetType);
                     for (int a = 0; a < mLayerList.Count; a++)
                     {
-                        aLayer = (LY)mLayerList[a];
+                        aLayer = (Layer)mLayerList[a];
                         aNodeList = aLayer.NodeList;
                         for (int b = 0; b < aNodeList.Count; b++)
                         {
-                            aNode = (ND)aNodeList[b];
+                            aNode = (Node)aNodeList[b];
                             aRow = aTable.Rows[aStartIndex];
                             aNode.NodeType = int.Parse(aRow["NodeType"].ToString());
                             aNode.ExpandLinkWeightList(aRow["NodeLinkList"].ToString());
@@ -159,27 +159,27 @@ namespace FINET
             mBiasValue = pBiasValue;
             mNetworkType = pNetworkType;
             // Node keys restart at 0 for every network built; link keys are not reset.
-            ND.nID = 0;
+            Node.nID = 0;
             // Samples size their arrays from these statics when they are constructed, so they must
             // be created after this call.
-            SS.TotalInputNodes = mTotalInputNodes;
-            SS.TotalOutputNodes = mTotalOutputNodes;
+            Sample.TotalInputNodes = mTotalInputNodes;
+            Sample.TotalOutputNodes = mTotalOutputNodes;
             // BUILD INPUT LAYER
             for (int i = 0; i < mTotalInputNodes; i++)
             {
-                 mInputNodeList.Add(new ND(aB, 1, 0));
+                 mInputNodeList.Add(new Node(aB, 1, 0));
             }
             // Layer 0 takes mInputNodeList itself as its node list, and the output layer takes
             // mOutputNodeList. Nodes reached through either list or through mLayerList are
             // therefore the same objects.
-            mLayerList.Add(new LY(aB));
-            ((LY)mLayerList[aB]).NodeList = mInputNodeList;
+            mLayerList.Add(new Layer(aB));
+            ((Layer)mLayerList[aB]).NodeList = mInputNodeList;
             aB++;
             // BUILD HIDDEN LAYERS
             for (int a = 0; a < mTotalHiddenLayers; a++)
             {
-                mLayerList.Add(new LY(aB));
-                aNodeList = ((LY)mLayerList[aB]).NodeList;
+                mLayerList.Add(new Layer(aB));
+                aNodeList = ((Layer)mLayerList[aB]).NodeList;
                 for (int b = 0; b < mTotalHiddenNodesPerLayer; b++)
                 {
                     // Only the first hidden layer links back to the input nodes. aInputLink is
@@ -194,21 +194,21 @@ namespace FINET
                     {
                         aTotalLinks = mTotalHiddenNodesPerLayer;
                     }
-                    aNodeList.Add(new ND(aB, 2, aTotalLinks));
+                    aNodeList.Add(new Node(aB, 2, aTotalLinks));
                 }
                 aInputLink = false;
-                ((LY)mLayerList[aB]).NodeList = aNodeList;
+                ((Layer)mLayerList[aB]).NodeList = aNodeList;
                 aB++;
             }
             // BUILD OUTPUT LAYER
-            mLayerList.Add(new LY(aB));
+            mLayerList.Add(new Layer(aB));
             for (int c = 0; c < mTotalOutputNodes; c++)
             {
                  // Output nodes get one link per hidden node, for example 10 links each when
                  // hidden layers hold 10 nodes.
-                 mOutputNodeList.Add(new ND(aB, 3, mTotalHiddenNodesPerLayer));
+                 mOutputNodeList.Add(new Node(aB, 3, mTotalHiddenNodesPerLayer));
             } // FOR EACH OUTPUT NODE
-            ((LY)mLayerList[aB]).NodeList = mOutputNodeList;
+            ((Layer)mLayerList[aB]).NodeList = mOutputNodeList;
         } // CREATE
         /// <summary>
         /// Each pass makes as many random picks as there are samples, so within a pass some samples
@@ -263,25 +263,25 @@ namespace FINET
         public void ForwardPropagateInputPattern()
         {
             System.Collections.ArrayList aOutputNodeList, aInputNodeList, aLinkList;
-            LY aLayer, aNextLayer;
-            ND aInputNode, aOutputNode;
-            LK aLink;
+            Layer aLayer, aNextLayer;
+            Node aInputNode, aOutputNode;
+            Link aLink;
             double aSum = 0;
             for (int aLoopLayer = 1; aLoopLayer < mLayerList.Count; aLoopLayer++)
             {
-                aLayer = (LY)mLayerList[aLoopLayer - 1];
+                aLayer = (Layer)mLayerList[aLoopLayer - 1];
                 aInputNodeList = aLayer.NodeList;
-                aNextLayer = (LY)mLayerList[aLoopLayer];
+                aNextLayer = (Layer)mLayerList[aLoopLayer];
                 aOutputNodeList = aNextLayer.NodeList;
                 for (int aOutputNodeIndex = 0; aOutputNodeIndex < aOutputNodeList.Count; aOutputNodeIndex++)
                 {
-                    aOutputNode = (ND)aOutputNodeList[aOutputNodeIndex];
+                    aOutputNode = (Node)aOutputNodeList[aOutputNodeIndex];
                     aLinkList = aOutputNode.LinkList;
                     aSum = 0;
                     for (int aInputNodeIndex = 0; aInputNodeIndex < aLinkList.Count; aInputNodeIndex++)
                     {
-                        aInputNode = (ND)aInputNodeList[aInputNodeIndex];
-                        aLink = (LK)aOutputNode.LinkList[aInputNodeIndex];
+                        aInputNode = (Node)aInputNodeList[aInputNodeIndex];
+                        aLink = (Link)aOutputNode.LinkList[aInputNodeIndex];
                         aSum = aSum + ((double)aInputNode.NodeValue * (double)aLink.LinkWeight);
                     } // FOR EACH INPUT NODE
                     // When the bias is nonzero, the first node of each layer whose type matches
@@ -310,16 +310,16 @@ namespace FINET
         public void BackPropagate()
         {
             System.Collections.ArrayList aOutputNodeList, aInputNodeList, aLinkList;
-            LY aLayer, aNextLayer;
-            LK aLink;
-            ND aInputNode, aOutputNode, aNode;
+            Layer aLayer, aNextLayer;
+            Link aLink;
+            Node aInputNode, aOutputNode, aNode;
             double aDifference = 0;
             double aSum = 0;
             mNetworkError = 0;
             // DERIVE THE ERROR FOR THE OUTPUT LAYER
             for (int aN = 0; aN < mOutputNodeList.Count; aN++)
             {
-                aOutputNode = (ND)mOutputNodeList[aN];
+                aOutputNode = (Node)mOutputNodeList[aN];
                 // For example, a target of 1 and an output of 0.8 give a difference of 0.2 and an
                 // error signal of 0.2 × 0.8 × 0.2 = 0.032. The o(1 − o) factor is the slope of the
                 // sigmoid at that output.
@@ -339,13 +339,13 @@ namespace FINET
                 // layer i − 1 is processed. Stopping at i > 1 leaves the input layer without a
                 // signal; input nodes own no links, so none is needed. With four layers, layer 2
                 // gets its signals first and then layer 1.
-                aLayer = (LY)mLayerList[i - 1];
+                aLayer = (Layer)mLayerList[i - 1];
                 aInputNodeList = aLayer.NodeList;
-                aNextLayer = (LY)mLayerList[i];
+                aNextLayer = (Layer)mLayerList[i];
                 aOutputNodeList = aNextLayer.NodeList;
                 for (int aInputNodeIndex = 0; aInputNodeIndex < aInputNodeList.Count; aInputNodeIndex++)
                 {
-                    aInputNode = (ND)aInputNodeList[aInputNodeIndex];
+                    aInputNode = (Node)aInputNodeList[aInputNodeIndex];
                     // SUM THE ERROR FOR EACH LINK BACK TO THIS NODE
                     aSum = 0;
                     // This node's own o(1 − o) scales the weighted sum of the signals from the
@@ -353,12 +353,12 @@ namespace FINET
                     aDifference = aInputNode.NodeValue * (1 - aInputNode.NodeValue);
                     for (int aOutputNodeIndex = 0; aOutputNodeIndex < aOutputNodeList.Count; aOutputNodeIndex++)
                     {
-                        aOutputNode = (ND)aOutputNodeList[aOutputNodeIndex];
+                        aOutputNode = (Node)aOutputNodeList[aOutputNodeIndex];
                         aLinkList = aOutputNode.LinkList;
                         // Link aInputNodeIndex of every next-layer node is the link that comes
                         // from this node, following the position rule used when the network was
                         // built.
-                        aLink = (LK)aLinkList[aInputNodeIndex];
+                        aLink = (Link)aLinkList[aInputNodeIndex];
                         aSum = aSum + (aLink.LinkWeight * aOutputNode.OutputError);
                     } // FOR EACH NODE
                     // CALCULATE THIS NODE'S ERROR SIGNAL VALUE
@@ -371,18 +371,18 @@ namespace FINET
                 // Each weight changes by learning rate × receiving node's signal × sending node's
                 // value. For example, rate 0.5, signal 0.032 and input value 1 add 0.016. A
                 // sending value of 0 leaves that weight unchanged.
-                aLayer = (LY)mLayerList[aLX - 1];
+                aLayer = (Layer)mLayerList[aLX - 1];
                 aInputNodeList = aLayer.NodeList;
-                aNextLayer = (LY)mLayerList[aLX];
+                aNextLayer = (Layer)mLayerList[aLX];
                 aOutputNodeList = aNextLayer.NodeList;
                 for (int aNX = 0; aNX < aOutputNodeList.Count; aNX++)
                 {
-                    aOutputNode = (ND)aOutputNodeList[aNX];
+                    aOutputNode = (Node)aOutputNodeList[aNX];
                     aLinkList = aOutputNode.LinkList;
                     for (int aLK = 0; aLK < aLinkList.Count; aLK++)
                     {
-                        aLink = (LK)aLinkList[aLK];
-                        aInputNode = (ND)aInputNodeList[aLK];
+                        aLink = (Link)aLinkList[aLK];
+                        aInputNode = (Node)aInputNodeList[aLK];
                         aLink.LinkWeight = aLink.LinkWeight + (mLearningRate * aOutputNode.OutputError * aInputNode.NodeValue);
                     } // FOR EACH LINK
                 } // FOR EACH OUTPUT NODE
@@ -400,8 +400,8 @@ namespace FINET
             {
                 return;
             }
-            SS aSample;
-            ND aNode;
+            Sample aSample;
+            Node aNode;
             int aOutputIndex = 0;
             for (int aLoopOverSamples = 0; aLoopOverSamples < this.mSampleList.Count; aLoopOverSamples++)
             {
@@ -409,7 +409,7 @@ namespace FINET
                 // DISPLAY THE INPUT SAMPLE
                 for (int aInputIndex = 0; aInputIndex < mTotalInputNodes; aInputIndex++)
                 {
-                    aNode = (ND)mInputNodeList[aInputIndex];
+                    aNode = (Node)mInputNodeList[aInputIndex];
                     // A line break goes before inputs 0, 5, 10 and so on, so 25 inputs print as
                     // five rows.
                     if ((aInputIndex % 5) == 0)
@@ -423,9 +423,9 @@ namespace FINET
                 ForwardPropagateInputPattern(); 
                 // The returned value is used as a position in mOutputNodeList.
                 aOutputIndex = this.GetNetworkOutputWithHighestValue();
-                aSample = (SS)this.mSampleList[aLoopOverSamples];
+                aSample = (Sample)this.mSampleList[aLoopOverSamples];
                 string aDescription1= aSample.OutputTargetDescription;
-                aNode = (ND)mOutputNodeList[aOutputIndex];
+                aNode = (Node)mOutputNodeList[aOutputIndex];
                 string aDescription2 = aNode.TargetDescription;
                 System.Console.Write(aDescription1);
                 System.Console.Write("/");

@@ -139,7 +139,7 @@ namespace FINET
 		{
 			if( INVALID ) return;
 
-			SS tSample;
+			Sample tSample;
 			DataRow tRow;
 			DataTable tTable = new DataTable( mSampleTableName );
 			DataColumn[] tDataColumnArray = SetDataColumnNames( mSampleTableName );
@@ -147,14 +147,14 @@ namespace FINET
 			int i;
 			for( i = 0; i < mSampleList.Count; i++ )
 			{
-				tSample = ( SS ) mSampleList[ i ];
+				tSample = ( Sample ) mSampleList[ i ];
 				tRow = tTable.NewRow();
 				tRow[ "InputBitPattern" ] = tSample.InputBitPattern;
 				tRow[ "SampleDescription1" ] = tSample.SampleDescription1;
 				tRow[ "SampleDescription2" ] = tSample.SampleDescription2;
 				tRow[ "SampleDescription3" ] = tSample.SampleDescription3;
-				tRow[ "TotalInputNodes" ] = SS.TotalInputNodes;
-				tRow[ "TotalOutputNodes" ] = SS.TotalOutputNodes;
+				tRow[ "TotalInputNodes" ] = Sample.TotalInputNodes;
+				tRow[ "TotalOutputNodes" ] = Sample.TotalOutputNodes;
 				tRow[ "InputValueList" ] = tSample.CompressInputValueList();
 				tRow[ "OutputTargetValueList" ] = tSample.CompressOutputTargetValueList();
 				tRow[ "OutputTargetIndex" ] = tSample.OutputTargetIndex;
@@ -171,7 +171,7 @@ namespace FINET
 		{
 			if( !pAppend )
 				RemoveAllSamples();
-			SS tSample;
+			Sample tSample;
 			DataRow tRow;
 
 			DataTable tTable = new DataTable( mSampleTableName );
@@ -192,7 +192,7 @@ namespace FINET
 				tRow = tTable.Rows[ i ];
 				tOutputTargetDescription = tRow[ "OutputTargetDescription" ].ToString();
 				tOutputTargetIndex = int.Parse( tRow[ "OutputTargetIndex" ].ToString() );
-				tSample = new SS( tOutputTargetDescription, tOutputTargetIndex, 0.0, 0.0 );
+				tSample = new Sample( tOutputTargetDescription, tOutputTargetIndex, 0.0, 0.0 );
 				mSampleList.Add( tSample );
 				tInputValueList = tRow[ "InputValueList" ].ToString();
 				tSample.ExpandInputValueList( tInputValueList );
@@ -213,8 +213,8 @@ namespace FINET
 
 			string tNodeLinkList = "";
 
-			LY tLayer;
-			ND tNode;
+			Layer tLayer;
+			Node tNode;
 			ArrayList tNodeList = new ArrayList();
 
 			DataRow tRow;
@@ -238,11 +238,11 @@ namespace FINET
 			int i, j;
 			for( i = 0; i < mLayerList.Count; i++ )
 			{
-				tLayer = ( LY ) mLayerList[ i ];
+				tLayer = ( Layer ) mLayerList[ i ];
 				tNodeList = tLayer.NodeList;
 				for( j = 0; j < tNodeList.Count; j++ )
 				{
-					tNode = ( ND ) tNodeList[ j ];
+					tNode = ( Node ) tNodeList[ j ];
 					tRow = tTable.NewRow();
 					tRow[ "NodeType" ] = tNode.NodeType;
 					tRow[ "NodeKey" ] = tNode.NodeKey;
@@ -258,10 +258,10 @@ namespace FINET
 
 		public void RemoveOneSampleByKey( int pKey )
 		{
-			SS tSample;
+			Sample tSample;
 			for( int i = 0; i < mSampleList.Count; i++ )
 			{
-				tSample = ( SS ) mSampleList[ i ];
+				tSample = ( Sample ) mSampleList[ i ];
 				if( tSample.GetKey == pKey )
 				{
 					mSampleList.RemoveAt( i );
@@ -343,9 +343,9 @@ namespace FINET
 			}
 		}
 
-		public SS CreateOneSampleBitPattern( string pOutputTargetDescription, int pOutputTargetIndex, string pInputBitPattern )
+		public Sample CreateOneSampleBitPattern( string pOutputTargetDescription, int pOutputTargetIndex, string pInputBitPattern )
 		{
-			SS tSampleInput = new SS( pOutputTargetDescription, pOutputTargetIndex, pInputBitPattern );
+			Sample tSampleInput = new Sample( pOutputTargetDescription, pOutputTargetIndex, pInputBitPattern );
 			mSampleList.Add( tSampleInput );
 			return tSampleInput;
 		}
@@ -353,61 +353,61 @@ namespace FINET
 		public void CreateOneBlankSamplePattern( string pOutputTargetDescription, int pOutputTargetValue, double pDefaultInputValue,
 			double pDefaultOutputValue )
 		{
-			SS tSampleInput = new SS( pOutputTargetDescription, pOutputTargetValue, pDefaultInputValue, pDefaultOutputValue );
+			Sample tSampleInput = new Sample( pOutputTargetDescription, pOutputTargetValue, pDefaultInputValue, pDefaultOutputValue );
 			mSampleList.Add( tSampleInput );
 		}
 
 		public void SetSampleInputValue( int pSampleIndex, int pPatternIndex, double pValue )
 		{
-			SS tTestPattern = ( SS ) mSampleList[ pSampleIndex ];
+			Sample tTestPattern = ( Sample ) mSampleList[ pSampleIndex ];
 			tTestPattern.SetInputValue( pPatternIndex, pValue );
 		}
 
 		public void SetSampleOutputTargetValue( int pSampleIndex, int pPatternIndex, double pValue )
 		{
-			SS tTestPattern = ( SS ) mSampleList[ pSampleIndex ];
+			Sample tTestPattern = ( Sample ) mSampleList[ pSampleIndex ];
 			tTestPattern.SetOutputTargetValue( pPatternIndex, pValue );
 		}
 
 		public void SetSampleOutputDescription( int pIndex, string pDescription )
 		{
-			SS tTestPattern = ( SS ) mSampleList[ pIndex ];
+			Sample tTestPattern = ( Sample ) mSampleList[ pIndex ];
 			tTestPattern.OutputTargetDescription = pDescription;
 		}
 
 		public void InputOneSamplePatternToNetwork( int pIndex )
 		{
-			ND tNode;
-			SS tTestPattern = ( SS ) mSampleList[ pIndex ];
+			Node tNode;
+			Sample tTestPattern = ( Sample ) mSampleList[ pIndex ];
 
 			int i;
 			for( i = 0; i < mTotalInputNodes; i++ )
 			{
-				tNode = ( ND ) mInputNodeList[ i ];
+				tNode = ( Node ) mInputNodeList[ i ];
 				tNode.NodeValue = 0;
 			}
 
 			for( i = 0; i < mTotalInputNodes; i++ )
 			{
-				tNode = ( ND ) mInputNodeList[ i ];
+				tNode = ( Node ) mInputNodeList[ i ];
 				tNode.NodeValue = tTestPattern.GetInputValue( i );
 			}
 			for( i = 0; i < mTotalOutputNodes; i++ )
 			{
-				tNode = ( ND ) mOutputNodeList[ i ];
+				tNode = ( Node ) mOutputNodeList[ i ];
 				tNode.TargetValue = tTestPattern.GetOutputTargetValue( i );
 			}
 			int tOutputTargetIndex = tTestPattern.OutputTargetIndex;
-			tNode = ( ND ) mOutputNodeList[ tOutputTargetIndex ];
+			tNode = ( Node ) mOutputNodeList[ tOutputTargetIndex ];
 			tNode.TargetDescription = tTestPattern.OutputTargetDescription;
 		}
 
 		public void InputOneBitPatternToNetwork( string pBitmap )
 		{
-			ND tNode;
+			Node tNode;
 			for( int i = 0; i < mTotalInputNodes; i++ )
 			{
-				tNode = ( ND ) mInputNodeList[ i ];
+				tNode = ( Node ) mInputNodeList[ i ];
 				if( pBitmap.Substring( i, 1 ) == "1" )
 					tNode.NodeValue = 1;
 				else
@@ -417,10 +417,10 @@ namespace FINET
 
 		public void DumpSamples( int pModValue )
 		{
-			SS tSample;
+			Sample tSample;
 			for( int j = 0; j < mSampleList.Count; j++ )
 			{
-				tSample = ( SS ) mSampleList[ j ];
+				tSample = ( Sample ) mSampleList[ j ];
 				for( int i = 0; i < mTotalInputNodes; i++ )
 				{
 					if( i % pModValue == 0 )
@@ -429,7 +429,7 @@ namespace FINET
 				}
 				Console.WriteLine( "" );
 
-				tSample = ( SS ) mSampleList[ j ];
+				tSample = ( Sample ) mSampleList[ j ];
 				for( int i = 0; i < mTotalOutputNodes; i++ )
 				{
 					Console.Write( tSample.GetOutputTargetValue( i ) );
@@ -443,10 +443,10 @@ namespace FINET
 
 		public void DumpSamples() // prints a nice picture over time as well
 		{
-			SS tSample;
+			Sample tSample;
 			for( int j = 0; j < mSampleList.Count; j++ )
 			{
-				tSample = ( SS ) mSampleList[ j ];
+				tSample = ( Sample ) mSampleList[ j ];
 				Console.WriteLine( tSample.InputBitPattern );
 				for( int i = 0; i < tSample.InputBitPattern.Length; i++ )
 				{
@@ -459,7 +459,7 @@ namespace FINET
 				}
 				Console.WriteLine( "" );
 
-				tSample = ( SS ) mSampleList[ j ];
+				tSample = ( Sample ) mSampleList[ j ];
 				for( int i = 0; i < mTotalOutputNodes; i++ )
 				{
 					Console.Write( tSample.GetOutputTargetValue( i ) );
@@ -474,11 +474,11 @@ namespace FINET
 		public void DumpOutputValues()
 		{
 			int i;
-			ND tNode;
+			Node tNode;
 			string tString = "";
 			for( i = 0; i < mOutputNodeList.Count; i++ )
 			{
-				tNode = ( ND ) mOutputNodeList[ i ];
+				tNode = ( Node ) mOutputNodeList[ i ];
 				tString = i.ToString() + ":" + ( Convert.ToString( System.Math.Round( tNode.NodeValue, 5 ) ) );
 				Console.WriteLine( tString );
 			}
@@ -487,25 +487,25 @@ namespace FINET
 
 		public void SetNetworkInputValue( int pIndex, double pValue )
 		{
-			ND tNode = ( ND ) mInputNodeList[ pIndex ];
+			Node tNode = ( Node ) mInputNodeList[ pIndex ];
 			tNode.NodeValue = pValue;
 		}
 
 		public void SetNetworkOutputValue( int pIndex, double pValue )
 		{
-			ND tNode = ( ND ) mOutputNodeList[ pIndex ];
+			Node tNode = ( Node ) mOutputNodeList[ pIndex ];
 			tNode.NodeValue = pValue;
 		}
 
 		public int GetNetworkOutputWithHighestValue()
 		{
-			ND tNode = ( ND ) mOutputNodeList[ 0 ];
+			Node tNode = ( Node ) mOutputNodeList[ 0 ];
 
 			UInt32 tIndex = 0;
 			double tValue = tNode.NodeValue;
 			for( int i = 0; i < mOutputNodeList.Count; i++ )
 			{
-				tNode = ( ND ) mOutputNodeList[ i ];
+				tNode = ( Node ) mOutputNodeList[ i ];
 				if( tNode.NodeValue > tValue )
 				{
 					tIndex = ( UInt32 ) i;
@@ -518,10 +518,10 @@ namespace FINET
 
 		public void InitializeNetworkDescriptions()
 		{
-			ND tNode = ( ND ) mOutputNodeList[ 0 ];
+			Node tNode = ( Node ) mOutputNodeList[ 0 ];
 			for( int i = 0; i < mOutputNodeList.Count; i++ )
 			{
-				tNode = ( ND ) mOutputNodeList[ i ];
+				tNode = ( Node ) mOutputNodeList[ i ];
 				if( tNode.TargetDescription.Trim().Length > 0 )
 					tNode.TargetDescription = "";
 			}
@@ -529,13 +529,13 @@ namespace FINET
 
 		public int GetWinnerQualify( ref double pNodeValue ) // in/out
 		{
-			ND tNode = ( ND ) mOutputNodeList[ 0 ];
+			Node tNode = ( Node ) mOutputNodeList[ 0 ];
 
 			int tIndex = -1;
 			double tValue = -1;
 			for( int i = 0; i < mOutputNodeList.Count; i++ )
 			{
-				tNode = ( ND ) mOutputNodeList[ i ];
+				tNode = ( Node ) mOutputNodeList[ i ];
 				if( ( tNode.NodeValue > tValue ) && ( tNode.TargetDescription.Trim().Length == 0 ) )
 				{
 					tIndex = i;
@@ -548,19 +548,19 @@ namespace FINET
 
 		public void SetWinnerDisqualify( int pIndex )
 		{
-			ND tNode = ( ND ) mOutputNodeList[ pIndex ];
+			Node tNode = ( Node ) mOutputNodeList[ pIndex ];
 			tNode.TargetDescription = "X";
 		}
 
 		public double GetNetworkOutputWithHighestValueValue()
 		{
-			ND tNode = ( ND ) mOutputNodeList[ 0 ];
+			Node tNode = ( Node ) mOutputNodeList[ 0 ];
 
 			double tValue = tNode.NodeValue;
 			int i = 0;
 			for( i = 0; i < mOutputNodeList.Count; i++ )
 			{
-				tNode = ( ND ) mOutputNodeList[ i ];
+				tNode = ( Node ) mOutputNodeList[ i ];
 				if( tNode.NodeValue > tValue )
 				{
 					tValue = tNode.NodeValue;
@@ -572,32 +572,32 @@ namespace FINET
 
 		public double GetNetworkOutputValue( int pIndex )
 		{
-			ND tNode = ( ND ) mOutputNodeList[ pIndex ];
+			Node tNode = ( Node ) mOutputNodeList[ pIndex ];
 			return tNode.NodeValue;
 		}
 
 		public string GetNetworkOutputDescription( int pIndex )
 		{
-			ND tNode = ( ND ) mOutputNodeList[ pIndex ];
+			Node tNode = ( Node ) mOutputNodeList[ pIndex ];
 			return tNode.TargetDescription;
 		}
 
 		public void SetNetworkOutputDescription( int pIndex, string pDescription )
 		{
-			ND tNode = ( ND ) mOutputNodeList[ pIndex ];
+			Node tNode = ( Node ) mOutputNodeList[ pIndex ];
 			tNode.TargetDescription = pDescription;
 		}
 
 		public void SetNetworkOutputTargetValue( int pIndex, double pValue )
 		{
-			ND tNode;
+			Node tNode;
 			for( int i = 0; i < mOutputNodeList.Count; i++ )
 			{
-				tNode = ( ND ) mOutputNodeList[ i ];
+				tNode = ( Node ) mOutputNodeList[ i ];
 				if( tNode.TargetValue != 0 )
 					tNode.TargetValue = 0;
 			}
-			tNode = ( ND ) mOutputNodeList[ pIndex ];
+			tNode = ( Node ) mOutputNodeList[ pIndex ];
 			tNode.TargetValue = pValue;
 		}
 
@@ -637,9 +637,9 @@ namespace FINET
 			int tLayerKey = 0;
 			mTotalInputNodes = pTotalInputNodes;
 			mTotalOutputNodes = pTotalOutputNodes;
-			ND.nID = 0;
-			SS.TotalInputNodes = mTotalInputNodes;
-			SS.TotalOutputNodes = mTotalOutputNodes;
+			Node.nID = 0;
+			Sample.TotalInputNodes = mTotalInputNodes;
+			Sample.TotalOutputNodes = mTotalOutputNodes;
 
 			// with layers there are different default bit patterns for output nodes 
 			// where the wining node is "1" and the others which are "-1". Maybe this to simulate charge and discharge,
@@ -649,7 +649,7 @@ namespace FINET
 			// create the Input Nodes
 			for( int i = 0; i < mTotalInputNodes; i++ )
 			{
-				mInputNodeList.Add( new ND( tLayerKey, INPUT_NODE_TYPE, 0 ) );
+				mInputNodeList.Add( new Node( tLayerKey, INPUT_NODE_TYPE, 0 ) );
 			}
 
 			// it could just be a sample but save input layer for proper data flow topology
@@ -662,20 +662,20 @@ namespace FINET
 			// as every other layer as well as those leading set of linkages from Inputs to first Layer
 			// retrievals.
 
-			mLayerList.Add( new LY( tLayerKey ) );
-			( ( LY ) mLayerList[ tLayerKey ] ).NodeList = mInputNodeList;
+			mLayerList.Add( new Layer( tLayerKey ) );
+			( ( Layer ) mLayerList[ tLayerKey ] ).NodeList = mInputNodeList;
 			tLayerKey++;
 
-			mLayerList.Add( new LY( tLayerKey ) );
+			mLayerList.Add( new Layer( tLayerKey ) );
 
 			// create the Output Nodes
 			// make sure that the link lists are initialized
 			for( int i = 0; i < mTotalOutputNodes; i++ )
 			{
-				mOutputNodeList.Add( new ND( tLayerKey, OUTPUT_NODE_TYPE, mTotalInputNodes ) );
+				mOutputNodeList.Add( new Node( tLayerKey, OUTPUT_NODE_TYPE, mTotalInputNodes ) );
 			}
 
-			( ( LY ) mLayerList[ tLayerKey ] ).NodeList = mOutputNodeList;
+			( ( Layer ) mLayerList[ tLayerKey ] ).NodeList = mOutputNodeList;
 		}
 
 		// Formal training process. pass in learning rate and error threshold
@@ -708,13 +708,13 @@ namespace FINET
 
 		private void ComputeError()
 		{
-			ND tNode;
+			Node tNode;
 			mNetworkError = 0.0;
 			double tError = 0.0;
 
 			for( int i = 0; i < mOutputNodeList.Count; i++ )
 			{
-				tNode = ( ND ) mOutputNodeList[ i ];
+				tNode = ( Node ) mOutputNodeList[ i ];
 				tError = tNode.TargetValue - tNode.Activation;
 				if( ( tError > 999999.0 ) || ( tError < -999999.0 ) )
 				{
@@ -729,20 +729,20 @@ namespace FINET
 
 		private void AdjustWeights()
 		{
-			ND tNode, tInputNode;
+			Node tNode, tInputNode;
 			ArrayList tLinkList;
-			LK tLink;
+			Link tLink;
 			double tError;
 
 			for( int i = 0; i < mOutputNodeList.Count; i++ )
 			{
-				tNode = ( ND ) mOutputNodeList[ i ];
+				tNode = ( Node ) mOutputNodeList[ i ];
 				tError = tNode.OutputError;
 				tLinkList = tNode.LinkList;
 				for( int j = 0; j < tLinkList.Count; j++ )
 				{
-					tInputNode = ( ND ) mInputNodeList[ j ]; // knows that input nodes are in sequence
-					tLink = ( LK ) tLinkList[ j ];
+					tInputNode = ( Node ) mInputNodeList[ j ]; // knows that input nodes are in sequence
+					tLink = ( Link ) tLinkList[ j ];
 					tLink.LinkWeight = tLink.LinkWeight + mLearningRate * tError * tInputNode.NodeValue;
 				}
 			}
@@ -753,19 +753,19 @@ namespace FINET
 		private void SimulateNet()
 		{
 			double tValue;
-			ND tInputNode, tNetNode;
+			Node tInputNode, tNetNode;
 			ArrayList tLinkList;
-			LK tLink;
+			Link tLink;
 			// each time through this loop another output layer node is calculated
 			for( int i = 0; i < mOutputNodeList.Count; i++ )
 			{
 				tValue = 0;
-				tNetNode = ( ND ) mOutputNodeList[ i ];
+				tNetNode = ( Node ) mOutputNodeList[ i ];
 				tLinkList = tNetNode.LinkList;
 				for( int j = 0; j < tLinkList.Count; j++ )
 				{
-					tLink = ( LK ) tLinkList[ j ]; // handle the particular link
-					tInputNode = ( ND ) mInputNodeList[ j ];
+					tLink = ( Link ) tLinkList[ j ]; // handle the particular link
+					tInputNode = ( Node ) mInputNodeList[ j ];
 					tValue += tLink.LinkWeight * tInputNode.NodeValue;
 				}
 
@@ -779,27 +779,27 @@ namespace FINET
 
 		public void ReportNetwork()
 		{
-			LY tLayer;
-			ND tNode;
-			LK tLink;
+			Layer tLayer;
+			Node tNode;
+			Link tLink;
 			int i, j, k;
 			for( i = 0; i < mLayerList.Count; i++ )
 			{
-				tLayer = ( LY ) mLayerList[ i ];
+				tLayer = ( Layer ) mLayerList[ i ];
 				Console.Write( "Layer: " );
 				Console.WriteLine( i.ToString() );
 				for( j = 0; j < tLayer.NodeList.Count; j++ )
 				{
 					Console.Write( "   Node: " );
-					tNode = ( ND ) tLayer.NodeList[ j ];
+					tNode = ( Node ) tLayer.NodeList[ j ];
 					Console.Write( tNode.NodeKey );
 					Console.Write( "   " );
 					Console.WriteLine( tNode.NodeValue );
 					for( k = 0; k < tNode.mLinkList.Count; k++ )
 					{
 						Console.Write( "      Link: " );
-						tNode = ( ND ) tLayer.NodeList[ j ];
-						tLink = ( LK ) tNode.LinkList[ k ];
+						tNode = ( Node ) tLayer.NodeList[ j ];
+						tLink = ( Link ) tNode.LinkList[ k ];
 						Console.Write( tLink.GetKey.ToString() );
 						Console.Write( "      " );
 						Console.WriteLine( tLink.LinkWeight.ToString() );
@@ -814,7 +814,7 @@ namespace FINET
 			int m;
 			for( m = 0; m < mOutputNodeList.Count; m++ )
 			{
-				tNode = ( ND ) mOutputNodeList[ m ];
+				tNode = ( Node ) mOutputNodeList[ m ];
 				Console.Write( " Output Node: " );
 				Console.WriteLine( m.ToString() );
 				Console.WriteLine( "Value:  " + tNode.NodeValue.ToString() );
@@ -835,15 +835,15 @@ namespace FINET
 			// questionable state, the anomaly and generate the opposite from
 			// the standard state they have ingrained.
 
-			SS tSample;
-			ND tNode;
+			Sample tSample;
+			Node tNode;
 			int tMaxIndex = 0;
 			for( int i = 0; i < mSampleList.Count; i++ )
 			{
 				InputOneSamplePatternToNetwork2( i );
 				for( int j = 0; j < mTotalInputNodes; j++ )
 				{
-					tNode = ( ND ) mInputNodeList[ j ];
+					tNode = ( Node ) mInputNodeList[ j ];
 					if( j % 5 == 0 )
 						Console.WriteLine( "" );
 					Console.Write( tNode.NodeValue.ToString() );
@@ -853,9 +853,9 @@ namespace FINET
 				SimulateNet();
 
 				tMaxIndex = GetNetworkOutputWithHighestValue();
-				tSample = ( SS ) mSampleList[ i ];
+				tSample = ( Sample ) mSampleList[ i ];
 				string tSampleDescription = tSample.OutputTargetDescription;
-				tNode = ( ND ) mOutputNodeList[ tMaxIndex ];
+				tNode = ( Node ) mOutputNodeList[ tMaxIndex ];
 				string tOutputDescription = tNode.TargetDescription;
 				Console.Write( tSampleDescription );
 				Console.Write( "/" );
@@ -866,19 +866,19 @@ namespace FINET
 
 		public void InputOneSamplePatternToNetwork2( int pIndex ) // in Adaline change off values of 0 to -1
 		{
-			ND tNode;
+			Node tNode;
 			InputOneSamplePatternToNetwork( pIndex );
 
 			for( int i = 0; i < mInputNodeList.Count; i++ )
 			{
-				tNode = ( ND ) mInputNodeList[ i ];
+				tNode = ( Node ) mInputNodeList[ i ];
 				if( tNode.NodeValue == 0.0 )
 					tNode.NodeValue = -1.0;
 			}
 
 			for( int i = 0; i < mOutputNodeList.Count; i++ )
 			{
-				tNode = ( ND ) mOutputNodeList[ i ];
+				tNode = ( Node ) mOutputNodeList[ i ];
 				if( tNode.TargetValue == 0.0 )
 					tNode.TargetValue = -1.0;
 			}

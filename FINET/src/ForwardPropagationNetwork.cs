@@ -30,9 +30,9 @@ namespace FINET
         {
             int aNodeIndex = 0;
             // GET THE DATA
-            LY aLayer;
+            Layer aLayer;
             System.Collections.ArrayList aNodeList = new System.Collections.ArrayList();
-            ND aNode;
+            Node aNode;
             DataRow aRow;
             DataTable aTable = new DataTable(mNetworkTableName);
             DataColumn[] aColumnList;
@@ -57,11 +57,11 @@ namespace FINET
             // ones.
             for (int a = 0; a < mLayerList.Count; a++)
             {
-                aLayer = (LY)mLayerList[a];
+                aLayer = (Layer)mLayerList[a];
                 aNodeList = aLayer.NodeList;
                 for (int b = 0; b < aNodeList.Count; b++)
                 {
-                    aNode = (ND)aNodeList[b];
+                    aNode = (Node)aNodeList[b];
                     aRow = aTable.Rows[aNodeIndex++];
                     aNode.NodeType = int.Parse(aRow["NodeType"].ToString());
                     aNode.ExpandLinkWeightList(aRow["NodeLinkList"].ToString());
@@ -88,22 +88,22 @@ namespace FINET
             mTotalHiddenLayers = pTotalHiddenLayers;
             mTotalHiddenNodesPerLayer = pTotalHiddenNodesPerLayer;
             mBiasValue = pBiasValue;
-            ND.nID = 0;
-            SS.TotalInputNodes = mTotalInputNodes;
-            SS.TotalOutputNodes = mTotalOutputNodes;
+            Node.nID = 0;
+            Sample.TotalInputNodes = mTotalInputNodes;
+            Sample.TotalOutputNodes = mTotalOutputNodes;
             // BUILD INPUT LAYER
             for (int i = 0; i < mTotalInputNodes; i++)
             {
-                 mInputNodeList.Add(new ND(aB, 1, 0));
+                 mInputNodeList.Add(new Node(aB, 1, 0));
             }
-            mLayerList.Add(new LY(aB));
-            ((LY)mLayerList[aB]).NodeList = mInputNodeList;
+            mLayerList.Add(new Layer(aB));
+            ((Layer)mLayerList[aB]).NodeList = mInputNodeList;
             aB++;
             // BUILD HIDDEN LAYERS
             for (int a = 0; a < mTotalHiddenLayers; a++)
             {
-                mLayerList.Add(new LY(aB));
-                aNodeList = ((LY)mLayerList[aB]).NodeList;
+                mLayerList.Add(new Layer(aB));
+                aNodeList = ((Layer)mLayerList[aB]).NodeList;
                 for (int b = 0; b < mTotalHiddenNodesPerLayer; b++)
                 {
                     if (aInputLink)
@@ -114,19 +114,19 @@ namespace FINET
                     {
                         aTotalLinks = mTotalHiddenNodesPerLayer;
                     }
-                    aNodeList.Add(new ND(aB, 2, aTotalLinks));
+                    aNodeList.Add(new Node(aB, 2, aTotalLinks));
                 }
                 aInputLink = false;
-                ((LY)mLayerList[aB]).NodeList = aNodeList;
+                ((Layer)mLayerList[aB]).NodeList = aNodeList;
                 aB++;
             }
             // BUILD OUTPUT LAYER
-            mLayerList.Add(new LY(aB));
+            mLayerList.Add(new Layer(aB));
             for (int c = 0; c < mTotalOutputNodes; c++)
             {
-                 mOutputNodeList.Add(new ND(aB, 3, mTotalHiddenNodesPerLayer));
+                 mOutputNodeList.Add(new Node(aB, 3, mTotalHiddenNodesPerLayer));
             } // FOR EACH OUTPUT NODE
-            ((LY)mLayerList[aB]).NodeList = mOutputNodeList;
+            ((Layer)mLayerList[aB]).NodeList = mOutputNodeList;
         }
         /// <summary>
         /// Each pass feeds as many randomly chosen samples as the list holds through the forward
@@ -136,7 +136,7 @@ namespace FINET
         /// </summary>
         public void Train(double pLearningRate, double pErrorThreshHold)
         {
-            ND aNode;
+            Node aNode;
             int aLoop = 0;
             int aTrainingSteps = -1;
             mLearningRate = (double)pLearningRate;
@@ -152,7 +152,7 @@ namespace FINET
                     ForwardPropagateInputPattern();
                     for (int aN = 0; aN < mOutputNodeList.Count; aN++)
                     {
-                        aNode = (ND)mOutputNodeList[aN];
+                        aNode = (Node)mOutputNodeList[aN];
                         mNetworkError = mNetworkError + (0.5 * UT.Square(aNode.TargetValue - aNode.NodeValue));
                     } // FOR EACH OUTPUT NODE
                 } // FOR EACH SAMPLE
@@ -173,25 +173,25 @@ namespace FINET
         public void ForwardPropagateInputPattern()
         {
             System.Collections.ArrayList aOutputNodeList, aInputNodeList, aLinkList;
-            LY aLayer, aNextLayer;
-            ND aInputNode, aOutputNode;
-            LK aLink;
+            Layer aLayer, aNextLayer;
+            Node aInputNode, aOutputNode;
+            Link aLink;
             double aSum = 0;
             for (int aLoopLayer = 1; aLoopLayer < mLayerList.Count; aLoopLayer++)
             {
-                aLayer = (LY)mLayerList[aLoopLayer - 1];
+                aLayer = (Layer)mLayerList[aLoopLayer - 1];
                 aInputNodeList = aLayer.NodeList;
-                aNextLayer = (LY)mLayerList[aLoopLayer];
+                aNextLayer = (Layer)mLayerList[aLoopLayer];
                 aOutputNodeList = aNextLayer.NodeList;
                 for (int aOutputNodeIndex = 0; aOutputNodeIndex < aOutputNodeList.Count; aOutputNodeIndex++)
                 {
-                    aOutputNode = (ND)aOutputNodeList[aOutputNodeIndex];
+                    aOutputNode = (Node)aOutputNodeList[aOutputNodeIndex];
                     aLinkList = aOutputNode.LinkList;
                     aSum = 0;
                     for (int aInputNodeIndex = 0; aInputNodeIndex < aLinkList.Count; aInputNodeIndex++)
                     {
-                        aInputNode = (ND)aInputNodeList[aInputNodeIndex];
-                        aLink = (LK)aOutputNode.LinkList[aInputNodeIndex];
+                        aInputNode = (Node)aInputNodeList[aInputNodeIndex];
+                        aLink = (Link)aOutputNode.LinkList[aInputNodeIndex];
                         aSum = aSum + ((double)aInputNode.NodeValue * (double)aLink.LinkWeight);
                     } // FOR EACH INPUT NODE
                     // With a nonzero bias, the first node of each layer whose type matches
@@ -218,8 +218,8 @@ namespace FINET
         /// </summary>
         public void RunSamplesAsInput()
         {
-            SS aSample;
-            ND aNode;
+            Sample aSample;
+            Node aNode;
             int aOutputIndex = 0;
             for (int aLoopOverSamples = 0; aLoopOverSamples < this.mSampleList.Count; aLoopOverSamples++)
             {
@@ -227,7 +227,7 @@ namespace FINET
                 // DISPLAY THE INPUT SAMPLE
                 for (int aInputIndex = 0; aInputIndex < mTotalInputNodes; aInputIndex++)
                 {
-                    aNode = (ND)mInputNodeList[aInputIndex];
+                    aNode = (Node)mInputNodeList[aInputIndex];
                     // A line break goes before inputs 0, 5, 10 and so on.
                     if ((aInputIndex % 5) == 0)
                     {
@@ -239,9 +239,9 @@ namespace FINET
                 // FORWARD PROPAGATE AND DISPLAY OUTPUT
                 ForwardPropagateInputPattern(); 
                 aOutputIndex = this.GetNetworkOutputWithHighestValue();
-                aSample = (SS)this.mSampleList[aLoopOverSamples];
+                aSample = (Sample)this.mSampleList[aLoopOverSamples];
                 string aDescription1= aSample.OutputTargetDescription;
-                aNode = (ND)mOutputNodeList[aOutputIndex];
+                aNode = (Node)mOutputNodeList[aOutputIndex];
                 string aDescription2 = aNode.TargetDescription;
                 System.Console.Write(aDescription1);
                 System.Console.Write("/");

@@ -108,7 +108,7 @@ namespace FINET.Tests
         {
             ForwardPropagationNetwork aNetwork = new ForwardPropagationNetwork(3, 0, 3, 2, 0);
             aNetwork.CreateOneBlankSamplePattern("One", 1, 0.25, 0.5);
-            SS aBlank = (SS)aNetwork.SampleList[0];
+            Sample aBlank = (Sample)aNetwork.SampleList[0];
             Assert.Equal(0.25, aBlank.GetInputValue(2));
             Assert.Equal(0.5, aBlank.GetOutputTargetValue(0));
             Assert.Equal(1, aBlank.GetOutputTargetValue(1));
@@ -119,7 +119,7 @@ namespace FINET.Tests
             Assert.Equal(0.125, aBlank.GetInputValue(2));
             Assert.Equal("Uno", aBlank.ToString());
 
-            SS aPattern = aNetwork.CreateOneSampleBitPattern("Two", 0, "1x1");
+            Sample aPattern = aNetwork.CreateOneSampleBitPattern("Two", 0, "1x1");
             Assert.Equal(0, aPattern.GetInputValue(1));
             Assert.Equal("1/0/1/", aPattern.CompressInputValueList());
             aNetwork.RemoveOneSampleByKey(aBlank.GetKey);
@@ -137,12 +137,12 @@ namespace FINET.Tests
         [Fact]
         public void ExpandLinkWeightListReadsOneFieldPerLink()
         {
-            ND aNode = new ND(1, 3, 3);
+            Node aNode = new Node(1, 3, 3);
             aNode.ExpandLinkWeightList("0.5/-0.25/2/9/");
-            Assert.Equal(-0.25, ((LK)aNode.LinkList[1]).LinkWeight);
-            Assert.Equal(2, ((LK)aNode.LinkList[2]).LinkWeight);
+            Assert.Equal(-0.25, ((Link)aNode.LinkList[1]).LinkWeight);
+            Assert.Equal(2, ((Link)aNode.LinkList[2]).LinkWeight);
             aNode.ExpandLinkWeightList("");
-            Assert.Equal(0.5, ((LK)aNode.LinkList[0]).LinkWeight);
+            Assert.Equal(0.5, ((Link)aNode.LinkList[0]).LinkWeight);
             Assert.Throws<ArgumentOutOfRangeException>(() => aNode.ExpandLinkWeightList("1/2/"));
 
             // The weights come back the same where the decimal separator is a comma.
@@ -151,9 +151,9 @@ namespace FINET.Tests
             try
             {
                 aNode.ExpandLinkWeightList("0.5/-0.25/2/");
-                ND aCopy = new ND(1, 3, 3);
+                Node aCopy = new Node(1, 3, 3);
                 aCopy.ExpandLinkWeightList(aNode.CompressLinkWeightList());
-                Assert.Equal(-0.25, ((LK)aCopy.LinkList[1]).LinkWeight);
+                Assert.Equal(-0.25, ((Link)aCopy.LinkList[1]).LinkWeight);
             }
             finally
             {

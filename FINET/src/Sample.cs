@@ -10,11 +10,11 @@ using System;
 
 namespace FINET
 {
-    public class SS
+    public class Sample
     {
         private double[] mInputValueList;
         private double[] mOutputTargetValueList;
-        private int mNodeKey;
+        private int mSampleKey;
         /// <summary>
         /// Shared by all samples; each constructor takes the next value as that sample's key.
         /// </summary>
@@ -32,9 +32,9 @@ namespace FINET
         public static int mTotalInputNodes = 0;
         public static int mTotalOutputNodes = 0;
         private int mModValue = 0;
-        public SS(string pOutputTargetDescription, int pOutputTargetIndex, string pInputBitPattern)
+        public Sample(string pOutputTargetDescription, int pOutputTargetIndex, string pInputBitPattern)
         {
-            mNodeKey = nID++;
+            mSampleKey = nID++;
             mInputBitPattern = pInputBitPattern;
             // New arrays start all zero, and they stay that way if SetBitPatternInputOutputs
             // rejects the pattern's length.
@@ -44,10 +44,10 @@ namespace FINET
             mOutputTargetIndex = pOutputTargetIndex;
             SetBitPatternInputOutputs();
         } // CONSTRUCTOR
-        public SS(string pSampleDescription1, string pSampleDescription2, string pSampleDescription3, 
+        public Sample(string pSampleDescription1, string pSampleDescription2, string pSampleDescription3, 
                   string pOutputTargetDescription, int pOutputTargetIndex, string pInputBitPattern)
         {
-            mNodeKey = nID++;
+            mSampleKey = nID++;
             mInputBitPattern = pInputBitPattern;
             mInputValueList = new double[mTotalInputNodes];
             mOutputTargetValueList = new double[mTotalOutputNodes];
@@ -64,9 +64,9 @@ namespace FINET
         /// a default of 0.1 and index 1 with three outputs give targets 0.1, 1, 0.1. No bit pattern
         /// is stored.
         /// </summary>
-        public SS(string pOutputTargetDescription, int pOutputTargetIndex, double pDefaultInputValue, double pDefaultOutputTargetValue)
+        public Sample(string pOutputTargetDescription, int pOutputTargetIndex, double pDefaultInputValue, double pDefaultOutputTargetValue)
         {
-            mNodeKey = nID++;
+            mSampleKey = nID++;
             mInputValueList = new double[mTotalInputNodes];
             mOutputTargetValueList = new double[mTotalOutputNodes];
             mOutputTargetDescription = pOutputTargetDescription;
@@ -188,7 +188,7 @@ namespace FINET
         {
             get
             {
-                return (mNodeKey);
+                return (mSampleKey);
             }
         }
         public static int TotalInputNodes

@@ -8,7 +8,7 @@ using System;
 
 namespace FINET
 {
-    public class ND 
+    public class Node 
     {
         /// <summary>
         /// Keys come from this shared counter. Network creation resets it to 0, so keys are unique
@@ -29,7 +29,7 @@ namespace FINET
         private double mOutputError = 0;  // USED FOR BACK PROPAGATION
         private double mActivation = 0;
         public System.Collections.ArrayList mLinkList = new System.Collections.ArrayList();
-        public ND(int pNodeLayer, int pNodeType, int pLinks)
+        public Node(int pNodeLayer, int pNodeType, int pLinks)
         {
             mNodeKey = nID++;
             mNodeLayer = pNodeLayer;
@@ -40,7 +40,7 @@ namespace FINET
             for (int a = 0; a < pLinks; a++)
             {
                // Each link starts with its own random weight.
-               mLinkList.Add(new LK());
+               mLinkList.Add(new Link());
             }           
         } // CONSTRUCTOR
         /// <summary>
@@ -50,10 +50,10 @@ namespace FINET
         public string CompressLinkWeightList()
         {
             string aCompressedString = "";
-            LK aLink;
+            Link aLink;
             for (int b = 0; b < mLinkList.Count; b++)
             {
-                aLink = (LK)mLinkList[b];
+                aLink = (Link)mLinkList[b];
                 aCompressedString = aCompressedString + aLink.LinkWeight.ToString(System.Globalization.CultureInfo.InvariantCulture) + "/";
             }
             return(aCompressedString);
@@ -65,7 +65,7 @@ namespace FINET
         /// </summary>
         public void ExpandLinkWeightList(string pLinkWeightList)
         {
-            LK aLink;
+            Link aLink;
             string aFieldString = "";
             int aStartIndex = -1;
             int aEndIndex = 0;
@@ -73,7 +73,7 @@ namespace FINET
             {
                 for (int a = 0; a < mLinkList.Count; a++)
                 {
-                    aLink = (LK)mLinkList[a];
+                    aLink = (Link)mLinkList[a];
                     aStartIndex++;
                     aEndIndex = pLinkWeightList.IndexOf("/", aStartIndex);
                     aFieldString = pLinkWeightList.Substring(aStartIndex, aEndIndex - aStartIndex);

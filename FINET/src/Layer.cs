@@ -4,11 +4,11 @@
  */
 namespace FINET
 {
-    public class LY
+    public class Layer
     {
         private int mLayerNumber;
         private System.Collections.ArrayList mNodeList = new System.Collections.ArrayList();
-        public LY(int lLayerNumber)
+        public Layer(int lLayerNumber)
         {
             mLayerNumber = lLayerNumber;
         }

@@ -4,13 +4,13 @@
  */
 namespace FINET
 {
-    public class LK 
+    public class Link 
     {
         private int mLinkKey;
         private double mWeight;
         private static int lID = 0;
         private static double mPreviousRandomDouble = 0;
-        public LK()
+        public Link()
         {
             mLinkKey = lID++;
             // The weight is a fraction below 1 in size, with a random sign.
