@@ -167,7 +167,7 @@ namespace FINET
             // BUILD INPUT LAYER
             for (int i = 0; i < mTotalInputNodes; i++)
             {
-                 mInputNodeList.Add(new Node(aB, 1, 0));
+                 mInputNodeList.Add(new Node(aB, INPUT_NODE_TYPE, 0));
             }
             // Layer 0 takes mInputNodeList itself as its node list, and the output layer takes
             // mOutputNodeList. Nodes reached through either list or through mLayerList are
@@ -194,7 +194,7 @@ namespace FINET
                     {
                         aTotalLinks = mTotalHiddenNodesPerLayer;
                     }
-                    aNodeList.Add(new Node(aB, 2, aTotalLinks));
+                    aNodeList.Add(new Node(aB, LAYER_NODE_TYPE, aTotalLinks));
                 }
                 aInputLink = false;
                 ((Layer)mLayerList[aB]).NodeList = aNodeList;
@@ -206,7 +206,7 @@ namespace FINET
             {
                  // Output nodes get one link per hidden node, for example 10 links each when
                  // hidden layers hold 10 nodes.
-                 mOutputNodeList.Add(new Node(aB, 3, mTotalHiddenNodesPerLayer));
+                 mOutputNodeList.Add(new Node(aB, OUTPUT_NODE_TYPE, mTotalHiddenNodesPerLayer));
             } // FOR EACH OUTPUT NODE
             ((Layer)mLayerList[aB]).NodeList = mOutputNodeList;
         } // CREATE
@@ -226,8 +226,8 @@ namespace FINET
             int aLoop = 0;
             int aTrainingSteps = -1;
             double aPassError = 0;
-            mLearningRate = (double)pLearningRate;
-            mErrorThreshHold = (double)pErrorThreshHold;
+            mLearningRate = pLearningRate;
+            mErrorThreshHold = pErrorThreshHold;
             // With an empty sample list no BackPropagate call runs, so the error stays at 999.
             mNetworkError = 999;
             do 
@@ -282,12 +282,12 @@ namespace FINET
                     {
                         aInputNode = (Node)aInputNodeList[aInputNodeIndex];
                         aLink = (Link)aOutputNode.LinkList[aInputNodeIndex];
-                        aSum = aSum + ((double)aInputNode.NodeValue * (double)aLink.LinkWeight);
+                        aSum = aSum + (aInputNode.NodeValue * aLink.LinkWeight);
                     } // FOR EACH INPUT NODE
                     // When the bias is nonzero, the first node of each layer whose type matches
-                    // NetworkType.HiddenNode is fixed to mBiasValue and its weighted sum is
+                    // LAYER_NODE_TYPE is fixed to mBiasValue and its weighted sum is
                     // discarded. That node then acts as a constant input to the next layer.
-                    if (mBiasValue != 0 && aOutputNode.NodeType == (int)FINET.NetworkType.HiddenNode && aOutputNodeIndex == 0)
+                    if (mBiasValue != 0 && aOutputNode.NodeType == LAYER_NODE_TYPE && aOutputNodeIndex == 0)
                     {
                     // IF BIAS ACTIVE AND NODE IS A HIDDEN NODE AND NODE IS THE FIRST HIDDEN NODE (BIAS NODE) IN THE LAYER
                         aOutputNode.NodeValue = mBiasValue;

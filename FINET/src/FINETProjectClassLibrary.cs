@@ -501,19 +501,19 @@ namespace FINET
 		{
 			Node tNode = ( Node ) mOutputNodeList[ 0 ];
 
-			UInt32 tIndex = 0;
+			int tIndex = 0;
 			double tValue = tNode.NodeValue;
 			for( int i = 0; i < mOutputNodeList.Count; i++ )
 			{
 				tNode = ( Node ) mOutputNodeList[ i ];
 				if( tNode.NodeValue > tValue )
 				{
-					tIndex = ( UInt32 ) i;
+					tIndex = i;
 					tValue = tNode.NodeValue;
 				}
 			}
 
-			return ( int ) tIndex;
+			return tIndex;
 		}
 
 		public void InitializeNetworkDescriptions()

@@ -94,7 +94,7 @@ namespace FINET
             // BUILD INPUT LAYER
             for (int i = 0; i < mTotalInputNodes; i++)
             {
-                 mInputNodeList.Add(new Node(aB, 1, 0));
+                 mInputNodeList.Add(new Node(aB, INPUT_NODE_TYPE, 0));
             }
             mLayerList.Add(new Layer(aB));
             ((Layer)mLayerList[aB]).NodeList = mInputNodeList;
@@ -114,7 +114,7 @@ namespace FINET
                     {
                         aTotalLinks = mTotalHiddenNodesPerLayer;
                     }
-                    aNodeList.Add(new Node(aB, 2, aTotalLinks));
+                    aNodeList.Add(new Node(aB, LAYER_NODE_TYPE, aTotalLinks));
                 }
                 aInputLink = false;
                 ((Layer)mLayerList[aB]).NodeList = aNodeList;
@@ -124,7 +124,7 @@ namespace FINET
             mLayerList.Add(new Layer(aB));
             for (int c = 0; c < mTotalOutputNodes; c++)
             {
-                 mOutputNodeList.Add(new Node(aB, 3, mTotalHiddenNodesPerLayer));
+                 mOutputNodeList.Add(new Node(aB, OUTPUT_NODE_TYPE, mTotalHiddenNodesPerLayer));
             } // FOR EACH OUTPUT NODE
             ((Layer)mLayerList[aB]).NodeList = mOutputNodeList;
         }
@@ -139,8 +139,8 @@ namespace FINET
             Node aNode;
             int aLoop = 0;
             int aTrainingSteps = -1;
-            mLearningRate = (double)pLearningRate;
-            mErrorThreshHold = (double)pErrorThreshHold;
+            mLearningRate = pLearningRate;
+            mErrorThreshHold = pErrorThreshHold;
             mNetworkError = 999;
             do 
             {
@@ -192,11 +192,11 @@ namespace FINET
                     {
                         aInputNode = (Node)aInputNodeList[aInputNodeIndex];
                         aLink = (Link)aOutputNode.LinkList[aInputNodeIndex];
-                        aSum = aSum + ((double)aInputNode.NodeValue * (double)aLink.LinkWeight);
+                        aSum = aSum + (aInputNode.NodeValue * aLink.LinkWeight);
                     } // FOR EACH INPUT NODE
                     // With a nonzero bias, the first node of each layer whose type matches
-                    // NetworkType.HiddenNode holds mBiasValue instead of its sum.
-                    if (mBiasValue != 0 && aOutputNode.NodeType == (int)FINET.NetworkType.HiddenNode && aOutputNodeIndex == 0)
+                    // LAYER_NODE_TYPE holds mBiasValue instead of its sum.
+                    if (mBiasValue != 0 && aOutputNode.NodeType == LAYER_NODE_TYPE && aOutputNodeIndex == 0)
                     {
                     // IF BIAS ACTIVE AND NODE IS A HIDDEN NODE AND NODE IS THE FIRST HIDDEN NODE (BIAS NODE) IN THE LAYER
                         aOutputNode.NodeValue = mBiasValue;
