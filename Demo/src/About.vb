@@ -17,6 +17,6 @@ Partial Public Class About
     Private Sub About_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         ' Centers the button: a 512-pixel form and a 75-pixel button give 256 - 37.5, rounded to
         ' 218.
-        cbClose.Left = (CType(CDbl(Me.Width) * 0.5 - (CDbl(cbClose.Width) * 0.5), Integer))
+        cbClose.Left = CType(Me.Width * 0.5 - cbClose.Width * 0.5, Integer)
     End Sub
 End Class

@@ -50,7 +50,7 @@ Partial Public Class Example_A
         If Not Fiocr1.PictureBox Is Nothing Then
             ' The image gets half the form width, so 1280 pixels gives 640, and the results panel
             ' height.
-            Fiocr1.PictureBox.ScaleImage(CType(CDbl(Me.Width) * 0.5, Integer), pnlTextResults.Height)
+            Fiocr1.PictureBox.ScaleImage(CType(Me.Width * 0.5, Integer), pnlTextResults.Height)
         End If
     End Sub
 

@@ -37,7 +37,7 @@ namespace TELROVIK
 
 		private double mBrightness=0.5;
 
-		private char mTargetOutputASCIIValue=(char)' ';
+		private char mTargetOutputASCIIValue=' ';
 
 		private float mTargetOutputValue=0;
 
@@ -71,7 +71,7 @@ namespace TELROVIK
 			mCharacterID=Character.nID;
 			Character.nID++;
 			mFont=new Font("Arial",8,FontStyle.Underline);
-			mTargetOutputASCIIValue=(char)' ';
+			mTargetOutputASCIIValue=' ';
 			mOriginalMatrix=new BitmapVector(1,1);
 			mBoundMatrix=new BitmapVector(1,1);
 			mThinnedMatrix=new BitmapVector(1,1);
@@ -113,7 +113,7 @@ namespace TELROVIK
 			Character.nID++;
 			InitializeGrid();
 			mFont=new Font("Arial",pRight-pLeft,FontStyle.Underline);
-			mTargetOutputASCIIValue=(char)' ';
+			mTargetOutputASCIIValue=' ';
 			mOriginalMatrix=new BitmapVector(pRight-pLeft,pBottom-pTop);
 			for (int y=pTop;y<pBottom;y++)
 			{
@@ -163,7 +163,7 @@ namespace TELROVIK
 		{
 			mCharacterID=Character.nID;
 			Character.nID++;
-			mTargetOutputASCIIValue=(char)' ';
+			mTargetOutputASCIIValue=' ';
 			InitializeGrid();
 			mOriginalMatrix=new BitmapVector(pBitmap,mBrightness);
 			mBoundMatrix=BindCharacter(mOriginalMatrix);
