@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' The program's jobs, through its own forms as MainForm joins them. The message boxes the forms
+''' What the program does, through its own forms as MainForm joins them. The message boxes the forms
 ''' show are answered by a timer that keeps their texts.
 ''' </summary>
 Public Class DemoTests

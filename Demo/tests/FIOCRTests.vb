@@ -3,7 +3,7 @@ Imports System.ComponentModel
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' The component's jobs and the rules they rest on, on Sample1.TIF and on pages drawn in the font
+''' What the component does and the rules it rests on, on Sample1.TIF and on pages drawn in the font
 ''' and size of the networks' templates.
 ''' </summary>
 Public Class FIOCRTests
